@@ -1,0 +1,6 @@
+''' <summary>
+''' Settings window with no controls or event handlers.
+''' </summary>
+Public Class frmSettings
+
+End Class
