@@ -217,6 +217,7 @@ end2:
     End Sub
 
     Private Function writeLog(ByVal str As String)
+        Console.WriteLine(str)
     End Function
 
     Private Sub 종료XToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 종료XToolStripMenuItem.Click
