@@ -168,16 +168,15 @@ end2:
     End Function
 
     ''' <summary>
-    ''' Releasing FnKeyCode after a shortcut fired ends the hold. If nothing fired, the swallowed
-    ''' key is sent again as a single press.
+    ''' Releasing FnKeyCode ends the hold. If no shortcut fired during it, the swallowed key is sent
+    ''' again as a single press.
     ''' </summary>
     Private Sub kHook_KeyUp(sender As Object, e As WindowsHookLib.KeyboardEventArgs) Handles kHook.KeyUp
         Select Case e.KeyCode
             Case FnKeyCode
                 e.Handled = True
-                If didSth Then
-                    FnKeyDown = False
-                Else
+                FnKeyDown = False
+                If Not didSth Then
                     MouseKeyboardLibrary.KeyboardSimulator.KeyPress(FnKeyCode)
                 End If
                 Exit Sub
