@@ -30,6 +30,10 @@ Public Class frmInfo
     ''' </summary>
     Dim didSth As Boolean
     ''' <summary>
+    ''' Set when KeyUp sends FnKeyCode again, until that press and release have passed the hook.
+    ''' </summary>
+    Dim FnKeyResent As Boolean
+    ''' <summary>
     ''' Only the exit menu item sets this. Until then, closing the form just hides it.
     ''' </summary>
     Dim EndPoint As Boolean = False
@@ -50,12 +54,14 @@ Public Class frmInfo
     End Sub
 
     ''' <summary>
-    ''' FnKeyCode itself is always swallowed. Pressing it starts a hold and clears didSth.
+    ''' FnKeyCode itself is swallowed, except the press that KeyUp sends again. Pressing it starts a
+    ''' hold and clears didSth.
     ''' </summary>
     Private Sub kHook_KeyDown(sender As Object, e As WindowsHookLib.KeyboardEventArgs) Handles kHook.KeyDown
 
         Select Case e.KeyCode
             Case FnKeyCode
+                If FnKeyResent Then Exit Sub
                 e.Handled = True
                 FnKeyDown = True
                 didSth = False
@@ -174,9 +180,14 @@ end2:
     Private Sub kHook_KeyUp(sender As Object, e As WindowsHookLib.KeyboardEventArgs) Handles kHook.KeyUp
         Select Case e.KeyCode
             Case FnKeyCode
+                If FnKeyResent Then
+                    FnKeyResent = False
+                    Exit Sub
+                End If
                 e.Handled = True
                 FnKeyDown = False
                 If Not didSth Then
+                    FnKeyResent = True
                     MouseKeyboardLibrary.KeyboardSimulator.KeyPress(FnKeyCode)
                 End If
                 Exit Sub

@@ -3,6 +3,7 @@
 ' background thread until its end, one key a line: "down <key>" or "up <key>", <key> a Keys name in
 ' any case. A key that no handler marks Handled passes on to other programs: it is written to
 ' standard output as "pass down A". A line it cannot read is skipped with a message on standard error.
+' A key that KeyboardSimulator sends comes back through the hook first, as injected input does.
 Namespace WindowsHookLib
 
     Public Class KeyboardEventArgs
@@ -18,6 +19,8 @@ Namespace WindowsHookLib
 
     Public Class KeyboardHook
 
+        Friend Shared ReadOnly Injected As New Concurrent.ConcurrentQueue(Of String)
+
         Public Event KeyDown(sender As Object, e As KeyboardEventArgs)
         Public Event KeyUp(sender As Object, e As KeyboardEventArgs)
 
@@ -29,7 +32,7 @@ Namespace WindowsHookLib
         End Sub
 
         Private Sub ReadKeys(input As IO.TextReader)
-            Dim line As String = input.ReadLine()
+            Dim line As String = NextLine(input)
             Do While line IsNot Nothing
                 Dim words() As String = line.ToLowerInvariant().Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries)
                 Dim key As Keys
@@ -41,8 +44,14 @@ Namespace WindowsHookLib
                 Else
                     Console.Error.WriteLine("skipped, not ""down <key>"" or ""up <key>"": " & line)
                 End If
-                line = input.ReadLine()
+                line = NextLine(input)
             Loop
         End Sub
+
+        Private Function NextLine(input As IO.TextReader) As String
+            Dim line As String = Nothing
+            If Injected.TryDequeue(line) Then Return line
+            Return input.ReadLine()
+        End Function
     End Class
 End Namespace

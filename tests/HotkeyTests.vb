@@ -4,17 +4,18 @@ Public Class HotkeyTests
     Sub VolumeAndMediaKeysWhileFnIsHeld()
         Dim output As String = Feed("down Apps", "down F10", "up F10", "down F11", "up F11", "down F12", "up F12",
                                     "down F7", "up F7", "down F8", "up F8", "down F9", "up F9", "up Apps")
-        Assert.Equal({"KeyPress VolumeMute", "KeyPress VolumeDown", "KeyPress VolumeUp",
-                      "KeyPress MediaPreviousTrack", "KeyPress MediaPlayPause", "KeyPress MediaNextTrack"},
-                     output.Split(CChar(vbLf)).Where(Function(l) l.StartsWith("KeyPress")))
+        Dim sent() As String = {"VolumeMute", "VolumeDown", "VolumeUp", "MediaPreviousTrack", "MediaPlayPause", "MediaNextTrack"}
+        Assert.Equal(sent.Select(Function(k) "KeyPress " & k), output.Split(CChar(vbLf)).Where(Function(l) l.StartsWith("KeyPress")))
         Assert.Contains("KeyDn : MUTE", output)
-        Assert.Equal({"pass down Pause"}, output.Split(CChar(vbLf)).Where(Function(l) l.StartsWith("pass")))
+        ' Only the sent keys reach other programs, not the F-keys or the Menu key.
+        Assert.Equal(sent.SelectMany(Function(k) {"pass down " & k, "pass up " & k}).Concat({"pass down Pause"}),
+                     output.Split(CChar(vbLf)).Where(Function(l) l.StartsWith("pass")))
     End Sub
 
     <Fact>
     Sub FnTappedAloneIsSentAgainOnceAndEndsTheHold()
         Dim output As String = Feed("down Apps", "up Apps", "down F10", "up F10")
-        Assert.Equal("KeyPress Apps" & vbLf & "pass down F10" & vbLf & "pass up F10" & vbLf & "pass down Pause" & vbLf, output)
+        Assert.Equal("KeyPress Apps" & vbLf & "pass down Apps" & vbLf & "pass up Apps" & vbLf & "pass down F10" & vbLf & "pass up F10" & vbLf & "pass down Pause" & vbLf, output)
     End Sub
 
     <Fact>
