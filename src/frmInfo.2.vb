@@ -34,14 +34,14 @@ Public Class frmInfo
     ''' </summary>
     Dim FnKeyResent As Boolean
     ''' <summary>
-    ''' Only the exit menu item sets this. Until then, closing the form just hides it.
+    ''' Only the exit menu item sets this. Until then, a close by the user just hides the form.
     ''' </summary>
     Dim EndPoint As Boolean = False
 
     Dim sBrtThd As System.Threading.Thread, gBrtThd As System.Threading.Thread
 
     Private Sub Form1_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If EndPoint = False Then
+        If EndPoint = False AndAlso e.CloseReason = CloseReason.UserClosing Then
             e.Cancel = True
             Me.Hide()
             Me.NotifyIcon1.ShowBalloonTip(3000, "Windows Hotkey Hooker", "창을 닫아도 계속 실행됩니다.", ToolTipIcon.Info)

@@ -47,6 +47,10 @@ Public Class WindowTests
         Assert.False(form.IsDisposed)
         Assert.True(form.NotifyIcon1.Visible)
         Assert.True(balloon)
+        ' Windows ending the session closes it for good.
+        Dim shutDown As New FormClosingEventArgs(CloseReason.WindowsShutDown, False)
+        GetType(Form).GetMethod("OnFormClosing", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(form, {shutDown})
+        Assert.False(shutDown.Cancel)
         form.Dispose()
     End Sub
 
