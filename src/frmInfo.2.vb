@@ -144,6 +144,8 @@ Public Class frmInfo
             Dim args() As Object = {CType(1, ULong), CType(v, Byte)}
             objMonitorMethodsInstance.InvokeMethod("WmiSetBrightness", args)
         Next
+        objMonitorMethodsCollection.Dispose()
+        objMonitorMethods.Dispose()
 
         Return Nothing
     End Function
@@ -168,8 +170,12 @@ Public Class frmInfo
                 End If
             Next
         Next
+        currentBrightnessCollection.Dispose()
+        currentBrightnessSearcher.Dispose()
         Return -1
 end2:
+        currentBrightnessCollection.Dispose()
+        currentBrightnessSearcher.Dispose()
         Return Br
     End Function
 

@@ -39,6 +39,7 @@ Namespace System.Management
     End Class
 
     Public Class ManagementObjectSearcher
+        Inherits ComponentModel.Component
         Private ReadOnly scope As ManagementScope, query As SelectQuery
 
         Public Sub New(scope As ManagementScope, query As SelectQuery)
@@ -53,6 +54,7 @@ Namespace System.Management
     End Class
 
     Public Class ManagementClass
+        Inherits ComponentModel.Component
         Private ReadOnly className As String
 
         Public Sub New(path As String)
@@ -68,6 +70,11 @@ Namespace System.Management
 
     Public Class ManagementObjectCollection
         Inherits Collections.ObjectModel.Collection(Of ManagementObject)
+        Implements IDisposable
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Clear()
+        End Sub
     End Class
 
     Public Class ManagementObject
