@@ -1,164 +1,261 @@
-<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class frmInfo
-    Inherits System.Windows.Forms.Form
+Imports WMIBrightnessControl
 
-    'Form은 Dispose를 재정의하여 구성 요소 목록을 정리합니다.
-    <System.Diagnostics.DebuggerNonUserCode()> _
-    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
-        ' The Finally lets the base form release its window handle even if disposing the component
-        ' container throws.
-        Try
-            If disposing AndAlso components IsNot Nothing Then
-                components.Dispose()
-            End If
-        Finally
-            MyBase.Dispose(disposing)
-        End Try
-    End Sub
+''' <summary>
+''' Tray form that installs a global keyboard hook. While FnKeyCode is held, the mapped function
+''' keys are swallowed and replaced by simulated mute, volume, media or brightness keys.
+''' </summary>
+Public Class frmInfo
 
-    'Windows Form 디자이너에 필요합니다.
-    Private components As System.ComponentModel.IContainer
+    Private WithEvents kHook As New WindowsHookLib.KeyboardHook
 
-    '참고: 다음 프로시저는 Windows Form 디자이너에 필요합니다.
-    '수정하려면 Windows Form 디자이너를 사용하십시오.
-    '코드 편집기를 사용하여 수정하지 마십시오.
-    <System.Diagnostics.DebuggerStepThrough()> _
-    Private Sub InitializeComponent()
-        Me.components = New System.ComponentModel.Container()
-        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmInfo))
-        Me.NotifyIcon1 = New System.Windows.Forms.NotifyIcon(Me.components)
-        Me.ContextMenuStrip1 = New System.Windows.Forms.ContextMenuStrip(Me.components)
-        Me.설정SToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.HotkeyHooker정보AToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripSeparator()
-        Me.종료XToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.Label1 = New System.Windows.Forms.Label()
-        Me.Label2 = New System.Windows.Forms.Label()
-        Me.Label3 = New System.Windows.Forms.Label()
-        Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
-        Me.Button1 = New System.Windows.Forms.Button()
-        Me.ContextMenuStrip1.SuspendLayout()
-        Me.SuspendLayout()
-        '
-        'NotifyIcon1
-        '
-        Me.NotifyIcon1.ContextMenuStrip = Me.ContextMenuStrip1
-        Me.NotifyIcon1.Icon = CType(resources.GetObject("NotifyIcon1.Icon"), System.Drawing.Icon)
-        Me.NotifyIcon1.Text = "Windows Hotkey Hooker"
-        Me.NotifyIcon1.Visible = True
-        '
-        'ContextMenuStrip1
-        '
-        Me.ContextMenuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.설정SToolStripMenuItem, Me.HotkeyHooker정보AToolStripMenuItem, Me.ToolStripMenuItem1, Me.종료XToolStripMenuItem})
-        Me.ContextMenuStrip1.Name = "ContextMenuStrip1"
-        Me.ContextMenuStrip1.Size = New System.Drawing.Size(209, 76)
-        '
-        '설정SToolStripMenuItem
-        '
-        Me.설정SToolStripMenuItem.Name = "설정SToolStripMenuItem"
-        Me.설정SToolStripMenuItem.Size = New System.Drawing.Size(208, 22)
-        Me.설정SToolStripMenuItem.Text = "설정(&S)..."
-        '
-        'HotkeyHooker정보AToolStripMenuItem
-        '
-        Me.HotkeyHooker정보AToolStripMenuItem.Name = "HotkeyHooker정보AToolStripMenuItem"
-        Me.HotkeyHooker정보AToolStripMenuItem.Size = New System.Drawing.Size(208, 22)
-        Me.HotkeyHooker정보AToolStripMenuItem.Text = "Hotkey Hooker 정보(&A)..."
-        '
-        'ToolStripMenuItem1
-        '
-        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
-        Me.ToolStripMenuItem1.Size = New System.Drawing.Size(205, 6)
-        '
-        '종료XToolStripMenuItem
-        '
-        Me.종료XToolStripMenuItem.Name = "종료XToolStripMenuItem"
-        Me.종료XToolStripMenuItem.Size = New System.Drawing.Size(208, 22)
-        Me.종료XToolStripMenuItem.Text = "종료(&X)"
-        '
-        'Label1
-        '
-        Me.Label1.Location = New System.Drawing.Point(12, 76)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(301, 229)
-        Me.Label1.TabIndex = 1
-        Me.Label1.Text = resources.GetString("Label1.Text")
-        '
-        'Label2
-        '
-        Me.Label2.AutoSize = True
-        Me.Label2.Font = New System.Drawing.Font("굴림", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(129, Byte))
-        Me.Label2.Location = New System.Drawing.Point(12, 9)
-        Me.Label2.Name = "Label2"
-        Me.Label2.Size = New System.Drawing.Size(266, 16)
-        Me.Label2.TabIndex = 2
-        Me.Label2.Text = "Windows Hotkey Hooker 버전 15309"
-        '
-        'Label3
-        '
-        Me.Label3.AutoSize = True
-        Me.Label3.Location = New System.Drawing.Point(13, 35)
-        Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(109, 12)
-        Me.Label3.TabIndex = 3
-        Me.Label3.Text = "제작: SampleAuthor"
-        '
-        'LinkLabel1
-        '
-        Me.LinkLabel1.AutoSize = True
-        Me.LinkLabel1.Location = New System.Drawing.Point(47, 47)
-        Me.LinkLabel1.Name = "LinkLabel1"
-        Me.LinkLabel1.Size = New System.Drawing.Size(121, 12)
-        Me.LinkLabel1.TabIndex = 4
-        Me.LinkLabel1.TabStop = True
-        Me.LinkLabel1.Text = "twitter.com/hotkeymaker"
-        '
-        'Button1
-        '
-        Me.Button1.Location = New System.Drawing.Point(243, 324)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(70, 26)
-        Me.Button1.TabIndex = 0
-        Me.Button1.Text = "닫기(&C)"
-        Me.Button1.UseVisualStyleBackColor = True
-        '
-        'frmInfo
-        '
-        Me.AcceptButton = Me.Button1
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 12.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(325, 362)
-        Me.Controls.Add(Me.Button1)
-        Me.Controls.Add(Me.LinkLabel1)
-        Me.Controls.Add(Me.Label3)
-        Me.Controls.Add(Me.Label2)
-        Me.Controls.Add(Me.Label1)
-        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
-        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
-        Me.MaximizeBox = False
-        Me.MinimizeBox = False
-        Me.Name = "frmInfo"
-        Me.Text = "Windows Hotkey Hooker"
-        Me.TopMost = True
-        Me.ContextMenuStrip1.ResumeLayout(False)
-        Me.ResumeLayout(False)
-        Me.PerformLayout()
+    Private testBrt As New CurrentBrightness
 
-    End Sub
+    '변수 목록
+    Dim FnKeyCode As Object = 93, MuteKey As Object = Keys.F10, VoDnKey As Object = Keys.F11, VoUpKey As Object = Keys.F12, _
+        MultiPrev As Object = Keys.F7, MultiPlay As Object = Keys.F8, MultiNext As Object = Keys.F9, _
+        BrightDn As Object = Keys.F1, BrightUp As Object = Keys.F2, FnKeyDown As Object = False
+
     ''' <summary>
-    ''' NotifyIcon1 and its menu belong to the components container, so they are disposed with this
-    ''' form. Hiding the form leaves the tray icon in place.
+    ''' Brightness calls go through delegates, but EndInvoke is called at once on each BeginInvoke.
+    ''' The WMI call therefore finishes before the hook handler returns.
     ''' </summary>
-    Friend WithEvents NotifyIcon1 As System.Windows.Forms.NotifyIcon
-    Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
-    Friend WithEvents 설정SToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents HotkeyHooker정보AToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents 종료XToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Private Delegate Function DelegateWMIGet() As Integer
+    Private Delegate Function DelegateWMISet(ByVal v As Integer)
+    Dim getWMIDel As New DelegateWMIGet(AddressOf getBrightness)
+    Dim setWMIDel As New DelegateWMISet(AddressOf setBrightness)
 
+    ''' <summary>
+    ''' Set when a shortcut fires during the current hold of FnKeyCode. KeyUp reads it to decide
+    ''' whether to send FnKeyCode back as an ordinary press.
+    ''' </summary>
+    Dim didSth As Boolean
+    ''' <summary>
+    ''' Set when KeyUp sends FnKeyCode again, until that press and release have passed the hook.
+    ''' </summary>
+    Dim FnKeyResent As Boolean
+    ''' <summary>
+    ''' Only the exit menu item sets this. Until then, a close by the user just hides the form.
+    ''' </summary>
+    Dim EndPoint As Boolean = False
+
+    Dim sBrtThd As System.Threading.Thread, gBrtThd As System.Threading.Thread
+
+    Private Sub Form1_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If EndPoint = False AndAlso e.CloseReason = CloseReason.UserClosing Then
+            e.Cancel = True
+            Me.Hide()
+            Me.NotifyIcon1.ShowBalloonTip(3000, "Windows Hotkey Hooker", "창을 닫아도 계속 실행됩니다.", ToolTipIcon.Info)
+        End If
+    End Sub
+
+    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        '후킹 시작
+        kHook.InstallHook()
+    End Sub
+
+    ''' <summary>
+    ''' FnKeyCode itself is swallowed, except the press that KeyUp sends again. Pressing it starts a
+    ''' hold and clears didSth.
+    ''' </summary>
+    Private Sub kHook_KeyDown(sender As Object, e As WindowsHookLib.KeyboardEventArgs) Handles kHook.KeyDown
+
+        Select Case e.KeyCode
+            Case FnKeyCode
+                If FnKeyResent Then Exit Sub
+                e.Handled = True
+                FnKeyDown = True
+                didSth = False
+                Exit Sub
+        End Select
+
+        ' Every key is marked handled while FnKeyCode is held. Case Else hands unmapped keys back,
+        ' so normal typing still reaches other programs.
+        If FnKeyDown Then
+            e.Handled = True
+            Select Case e.KeyCode
+                Case MuteKey
+                    '소리 끄기
+                    Me.writeLog("KeyDn : MUTE")
+                    MouseKeyboardLibrary.KeyboardSimulator.KeyPress(Windows.Forms.Keys.VolumeMute)
+                    didSth = True
+                Case VoDnKey
+                    '음량 내리기
+                    Me.writeLog("KeyDn : VOLUME DOWN")
+                    MouseKeyboardLibrary.KeyboardSimulator.KeyPress(Windows.Forms.Keys.VolumeDown)
+                    didSth = True
+                Case VoUpKey
+                    '음량 높이기
+                    Me.writeLog("KeyDn : VOLUME UP")
+                    MouseKeyboardLibrary.KeyboardSimulator.KeyPress(Windows.Forms.Keys.VolumeUp)
+                    didSth = True
+                Case MultiPrev
+                    '이전 곡
+                    Me.writeLog("KeyDn : PREV")
+                    MouseKeyboardLibrary.KeyboardSimulator.KeyPress(Windows.Forms.Keys.MediaPreviousTrack)
+                    didSth = True
+                Case MultiPlay
+                    '일시정지
+                    Me.writeLog("KeyDn : PLAY")
+                    MouseKeyboardLibrary.KeyboardSimulator.KeyPress(Windows.Forms.Keys.MediaPlayPause)
+                    didSth = True
+                Case MultiNext
+                    '다음 곡
+                    Me.writeLog("KeyDn : NEXT")
+                    MouseKeyboardLibrary.KeyboardSimulator.KeyPress(Windows.Forms.Keys.MediaNextTrack)
+                    didSth = True
+                Case BrightDn
+                    ' getBrightness returns -1 when no instance reports CurrentBrightness. In that
+                    ' case this branch sets 0.
+                    Dim Br As Integer = Me.getWMIDel.EndInvoke(Me.getWMIDel.BeginInvoke(Nothing, ""))
+                    Me.writeLog("Brightness Value is " & Br)
+                    ' Steps down by 6 and stops at 0, for example 50 becomes 44 and 3 becomes 0.
+                    Br = If(Br - 6 >= 0, Br - 6, 0)
+                    Me.writeLog("Change Brightness Value to " & Br)
+                    Me.setWMIDel.EndInvoke(Me.setWMIDel.BeginInvoke(Br, Nothing, ""))
+                    Me.writeLog("KeyDn : BRIGHT DOWN")
+                    didSth = True
+                Case BrightUp
+                    '화면 밝게 빠른 변환 방법
+                    Dim Br As Integer = Me.getWMIDel.EndInvoke(Me.getWMIDel.BeginInvoke(Nothing, ""))
+                    Me.writeLog("Brightness Value is " & Br)
+                    ' Steps up by 6 and stops at 100, for example 97 becomes 100.
+                    Br = If(Br + 6 <= 100, Br + 6, 100)
+                    Me.writeLog("Change Brightness Value to " & Br)
+                    Me.setWMIDel.EndInvoke(Me.setWMIDel.BeginInvoke(Br, Nothing, ""))
+                    Me.writeLog("KeyDn : BRIGHT UP")
+                    didSth = True
+                Case Else
+                    e.Handled = False
+            End Select
+        End If
+
+    End Sub
+
+    ''' <summary>
+    ''' Sets every instance of WmiMonitorBrightnessMethods to v. CType to Byte throws for values
+    ''' outside 0 to 255, so callers clamp v to 0 to 100 first.
+    ''' </summary>
+    Private Function setBrightness(ByVal v As Integer)
+        Dim objMonitorMethods As Management.ManagementClass = New Management.ManagementClass("WmiMonitorBrightnessMethods")  '제어
+        objMonitorMethods.Scope = New Management.ManagementScope("\\.\root\wmi")
+        Dim objMonitorMethodsCollection As Management.ManagementObjectCollection = objMonitorMethods.GetInstances
+
+        For Each objMonitorMethodsInstance As Management.ManagementObject In objMonitorMethodsCollection
+            Dim args() As Object = {CType(1, ULong), CType(v, Byte)}
+            objMonitorMethodsInstance.InvokeMethod("WmiSetBrightness", args)
+        Next
+        objMonitorMethodsCollection.Dispose()
+        objMonitorMethods.Dispose()
+
+        Return Nothing
+    End Function
+
+    ''' <summary>
+    ''' Returns the first CurrentBrightness found across all instances, or -1 if none reports it.
+    ''' </summary>
+    Private Function getBrightness() As Integer
+        Dim currentBrightnessScope As New Management.ManagementScope("\\.\root\wmi")
+        Dim GetQuery As New Management.SelectQuery("SELECT * FROM WmiMonitorBrightness")
+        Dim currentBrightnessSearcher As New Management.ManagementObjectSearcher(currentBrightnessScope, GetQuery)
+        Dim currentBrightnessCollection As Management.ManagementObjectCollection = currentBrightnessSearcher.Get()
+
+        Dim Br As Integer
+
+        For Each currentBrightnessInstance As Management.ManagementObject In currentBrightnessCollection
+            For Each pr As Management.PropertyData In currentBrightnessInstance.Properties
+                If pr.Name = "CurrentBrightness" Then
+                    Br = Int(pr.Value.ToString)
+                    ' Jumps past Return -1 so the first match is returned.
+                    GoTo end2
+                End If
+            Next
+        Next
+        currentBrightnessCollection.Dispose()
+        currentBrightnessSearcher.Dispose()
+        Return -1
+end2:
+        currentBrightnessCollection.Dispose()
+        currentBrightnessSearcher.Dispose()
+        Return Br
+    End Function
+
+    ''' <summary>
+    ''' Releasing FnKeyCode ends the hold. If no shortcut fired during it, the swallowed key is sent
+    ''' again as a single press.
+    ''' </summary>
+    Private Sub kHook_KeyUp(sender As Object, e As WindowsHookLib.KeyboardEventArgs) Handles kHook.KeyUp
+        Select Case e.KeyCode
+            Case FnKeyCode
+                If FnKeyResent Then
+                    FnKeyResent = False
+                    Exit Sub
+                End If
+                e.Handled = True
+                FnKeyDown = False
+                If Not didSth Then
+                    FnKeyResent = True
+                    MouseKeyboardLibrary.KeyboardSimulator.KeyPress(FnKeyCode)
+                End If
+                Exit Sub
+        End Select
+
+        ' Releases of mapped keys are also swallowed, so programs never see a key-up without its
+        ' key-down.
+        If FnKeyDown Then
+            e.Handled = True
+            Select Case e.KeyCode
+                Case MuteKey
+                    '소리 끄기
+                    Me.writeLog("KeyUp : MUTE")
+                Case VoDnKey
+                    '음량 내리기
+                    Me.writeLog("KeyDn : VOLUME DOWN")
+                Case VoUpKey
+                    '음량 높이기
+                    Me.writeLog("KeyDn : VOLUME UP")
+                Case MultiPrev
+                    '이전 곡
+                    Me.writeLog("KeyDn : PREV")
+                Case MultiPlay
+                    '일시정지
+                    Me.writeLog("KeyDn : PLAY")
+                Case MultiNext
+                    '다음 곡
+                    Me.writeLog("KeyDn : NEXT")
+                Case BrightDn
+                    Me.writeLog("KeyDn : BRIGHT DOWN")
+                Case BrightUp
+                    Me.writeLog("KeyDn : BRIGHT UP")
+                Case Else
+                    e.Handled = False
+            End Select
+        End If
+    End Sub
+
+    Private Function writeLog(ByVal str As String)
+        Console.WriteLine(str)
+    End Function
+
+    Private Sub 종료XToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles 종료XToolStripMenuItem.Click
+        ' Set before Application.Exit so FormClosing does not cancel the close.
+        EndPoint = True
+        Application.Exit()
+    End Sub
+
+    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+        Process.Start("http://twitter.com/hotkeymaker")
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Me.Close()
+    End Sub
+
+    Private Sub 설정SToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles 설정SToolStripMenuItem.Click
+        frmSettings.Show()
+    End Sub
+
+    Private Sub HotkeyHooker정보AToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles HotkeyHooker정보AToolStripMenuItem.Click
+        ' Shows this same form again, which closing only hid.
+        Me.Show()
+    End Sub
 End Class
