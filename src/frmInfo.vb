@@ -11,7 +11,7 @@ Public Class frmInfo
     Private testBrt As New CurrentBrightness
 
     '변수 목록
-    Dim FnKeyCode As Object = 93, MuteKey As Object = Keys.F10, VoDnKey As Object = Keys.F11, VoUpKey As Object = Keys.F12, _
+    Dim FnKeyCode As Object = Keys.Apps, MuteKey As Object = Keys.F10, VoDnKey As Object = Keys.F11, VoUpKey As Object = Keys.F12, _
         MultiPrev As Object = Keys.F7, MultiPlay As Object = Keys.F8, MultiNext As Object = Keys.F9, _
         BrightDn As Object = Keys.F1, BrightUp As Object = Keys.F2, FnKeyDown As Object = False
 
