@@ -40,7 +40,7 @@ Public Class frmInfo
 
     Dim sBrtThd As System.Threading.Thread, gBrtThd As System.Threading.Thread
 
-    Private Sub Form1_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+    Private Sub frmInfo_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If EndPoint = False AndAlso e.CloseReason = CloseReason.UserClosing Then
             e.Cancel = True
             Me.Hide()
@@ -48,7 +48,7 @@ Public Class frmInfo
         End If
     End Sub
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmInfo_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         '후킹 시작
         kHook.InstallHook()
     End Sub
